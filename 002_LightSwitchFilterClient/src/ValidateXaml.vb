@@ -36,6 +36,7 @@ Public NotInheritable Class ValidateXaml
             Dim attr As XAttribute = root.FirstAttribute
             Dim classAttr As XAttribute = Nothing
             While attr IsNot Nothing
+                Dim nextAttr As XAttribute = attr.NextAttribute
                 If attr.Name.LocalName = "Class" Then
                     classAttr = attr
                 End If
@@ -54,7 +55,7 @@ Public NotInheritable Class ValidateXaml
                     attr.Value = Convert.ToString(attr.Value) & ";assembly=" & assemblyName
                     root.Add(attr)
                 End If
-                attr = attr.NextAttribute
+                attr = nextAttr
             End While
             ' x:Class is dropped so the markup is loaded as loose XAML without its code-behind
             ' class.

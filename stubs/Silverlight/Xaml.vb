@@ -70,8 +70,10 @@ Namespace Global.System.Windows.Markup
 
         ''' <summary>Sets the element's attributes and children on instance; x:Class only where allowed.</summary>
         Friend Sub Apply(instance As Object, element As XElement, allowClass As Boolean)
-            For Each attribute In element.Attributes().Where(Function(a) Not a.IsNamespaceDeclaration)
-                If attribute.Name.NamespaceName = XamlNamespace Then
+            For Each attribute In element.Attributes()
+                If attribute.IsNamespaceDeclaration Then
+                    If attribute.Value.StartsWith(ClrNamespace) Then ClrType(attribute.Value, Nothing)
+                ElseIf attribute.Name.NamespaceName = XamlNamespace Then
                     SetDirective(instance, attribute, allowClass)
                 ElseIf attribute.Name.Namespace = XNamespace.None Then
                     SetProperty(instance, attribute.Name.LocalName, attribute.Value)
@@ -165,14 +167,24 @@ Namespace Global.System.Windows.Markup
             If name.NamespaceName = PresentationNamespace Then
                 PresentationTypes.TryGetValue(name.LocalName, type)
             ElseIf name.NamespaceName.StartsWith(ClrNamespace) Then
-                Dim parts = name.NamespaceName.Substring(ClrNamespace.Length).Split(";"c)
-                If parts.Length <> 2 OrElse Not parts(1).StartsWith("assembly=") Then
-                    Throw New XamlParseException("The namespace " & name.NamespaceName & " names no assembly")
-                End If
-                type = Assembly.Load(parts(1).Substring("assembly=".Length)).GetType(parts(0) & "." & name.LocalName)
+                type = ClrType(name.NamespaceName, name.LocalName)
             End If
             If type Is Nothing Then Throw New XamlParseException("Unknown element " & name.ToString())
             Return type
+        End Function
+
+        ''' <summary>
+        ''' The type of that name in "clr-namespace:N;assembly=A", or Nothing; throws where the namespace names
+        ''' no assembly, or one that holds no type of namespace N.
+        ''' </summary>
+        Private Shared Function ClrType(namespaceName As String, typeName As String) As Type
+            Dim parts = namespaceName.Substring(ClrNamespace.Length).Split(";"c)
+            If parts.Length <> 2 OrElse Not parts(1).StartsWith("assembly=") Then
+                Throw New XamlParseException("The namespace " & namespaceName & " names no assembly")
+            End If
+            Dim types = Assembly.Load(parts(1).Substring("assembly=".Length)).GetTypes().Where(Function(t) t.Namespace = parts(0)).ToList()
+            If types.Count = 0 Then Throw New XamlParseException("The namespace " & namespaceName & " holds no types")
+            Return types.FirstOrDefault(Function(t) t.Name = typeName)
         End Function
     End Class
 

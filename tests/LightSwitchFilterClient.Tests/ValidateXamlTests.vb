@@ -1,0 +1,52 @@
+Imports LightSwitchFilter.Client
+Imports Xunit
+
+' Two namespaces of this assembly, for markup that declares them without naming an assembly.
+Namespace Widgets
+    Public Class Knob
+    End Class
+End Namespace
+
+Namespace Gauges
+    Public Class Dial
+    End Class
+End Namespace
+
+Public Class ValidateXamlTests
+    Private Shared Function Resource(name As String) As Uri
+        Return New Uri("/LightSwitchFilterClient.Tests;component/Xaml/" & name, UriKind.Relative)
+    End Function
+
+    <Fact>
+    Public Sub MarkupThatLoadsHasNoErrors()
+        Assert.Equal("No errors detected", ValidateXaml.GetXamlErrors(Resource("Loads.xaml")))
+    End Sub
+
+    <Fact>
+    Public Sub AnUnknownAttributeIsNamedWithItsElement()
+        Dim answer = ValidateXaml.GetXamlErrors(Resource("UnknownAttribute.xaml"))
+
+        Assert.StartsWith("Error detected in: " & vbLf & vbLf & "<Button Content=""OK"" Colour=""Red""", answer)
+        Assert.EndsWith(vbLf & vbLf & "Attribute: Colour=""Red""", answer)
+    End Sub
+
+    <Fact>
+    Public Sub AnUnknownElementIsNamed()
+        Assert.StartsWith("Error found in:" & vbLf & vbLf & "<Gadget ", ValidateXaml.GetXamlErrors(Resource("UnknownElement.xaml")))
+    End Sub
+
+    <Fact>
+    Public Sub BrokenXmlIsReportedAsNotWellFormed()
+        Assert.Equal("Xaml not well formed, could not parse as XML", ValidateXaml.GetXamlErrors(Resource("NotWellFormed.xaml")))
+    End Sub
+
+    <Fact>
+    Public Sub NothingIsNamedWhenNoElementsRemovalLetsTheMarkupLoad()
+        Assert.Equal("", ValidateXaml.GetXamlErrors(Resource("UnknownRoot.xaml")))
+    End Sub
+
+    <Fact>
+    Public Sub EachClrNamespaceGetsTheCallersAssemblyAndTheClassIsDropped()
+        Assert.Equal("No errors detected", ValidateXaml.GetXamlErrors(Resource("TwoClrNamespaces.xaml")))
+    End Sub
+End Class
