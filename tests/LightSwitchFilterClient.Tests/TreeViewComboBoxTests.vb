@@ -9,12 +9,10 @@ Imports Xunit
 
 Public Class TreeViewComboBoxTests
     Public Class Node
-        Public Sub New(name As String, ParamArray children As Node())
-            Me.Name = name
+        Public Sub New(ParamArray children As Node())
             Me.Children = children
         End Sub
 
-        Public Property Name As String
         Public Property Children As Node()
     End Class
 
@@ -33,10 +31,10 @@ Public Class TreeViewComboBoxTests
             </fc:TreeViewComboBox.Template>
         </fc:TreeViewComboBox>"
 
-    Private Shared ReadOnly Pear As New Node("Pear")
-    Private Shared ReadOnly Fruit As New Node("Fruit", New Node("Apple"), Pear)
-    Private Shared ReadOnly Leek As New Node("Leek")
-    Private Shared ReadOnly Veg As New Node("Veg", Leek)
+    Private Shared ReadOnly Pear As New Node()
+    Private Shared ReadOnly Fruit As New Node(New Node(), Pear)
+    Private Shared ReadOnly Leek As New Node()
+    Private Shared ReadOnly Veg As New Node(Leek)
 
     ''' <summary>A combo box over the tree Fruit (Apple, Pear), Veg (Leek), its template applied.</summary>
     Private Shared Function ComboBoxOverTheTree(Optional markupText As String = Markup) As TreeViewComboBox
