@@ -282,8 +282,6 @@ Namespace Global.System.Windows.Controls
         Private isSelectedValue As Boolean
         Friend Item As Object
 
-        Public Property Header As Object
-
         ''' <summary>Selecting a tree item makes its item the tree's selected item.</summary>
         Public Property IsSelected As Boolean
             Get
@@ -315,7 +313,7 @@ Namespace Global.System.Windows.Controls
         Friend Shared Function CreateContainer(item As Object, template As DataTemplate) As TreeViewItem
             Dim container = TryCast(item, TreeViewItem)
             If container Is Nothing Then
-                container = New TreeViewItem With {.Header = item, .DataContext = item}
+                container = New TreeViewItem With {.DataContext = item}
                 Dim hierarchical = TryCast(template, HierarchicalDataTemplate)
                 If hierarchical?.ItemsSource IsNot Nothing Then
                     container.ItemTemplate = hierarchical
