@@ -179,22 +179,24 @@ namespace Microsoft.LightSwitch.Framework
 
         public TEntity AddNew()
         {
-            TEntity entity = Entry.CreateNew(this);
-            Entry.DetailsOf(entity).IsChanged = true;
+            IEntityEntry<TEntity> entry = Entry;
+            TEntity entity = entry.CreateNew(this);
+            entry.DetailsOf(entity).IsChanged = true;
             added.Add(entity);
-            Entry.Created(entity);
+            entry.Created(entity);
             return entity;
         }
 
         public IEnumerator<TEntity> GetEnumerator()
         {
+            IEntityEntry<TEntity> entry = Entry;
             Type implementationType = ServerHost.GetImplementationType(typeof(TEntity));
             foreach (KeyValuePair<int, IEntityImplementation> row in storage().Query(implementationType))
             {
                 if (!loaded.TryGetValue(row.Key, out TEntity entity))
                 {
-                    entity = Entry.CreateNew(this);
-                    Entry.DetailsOf(entity).Implementation = row.Value;
+                    entity = entry.CreateNew(this);
+                    entry.DetailsOf(entity).Implementation = row.Value;
                     loaded.Add(row.Key, entity);
                 }
                 yield return entity;
