@@ -210,9 +210,10 @@ namespace Microsoft.LightSwitch.Framework
 
         void IEntitySetStorage.SaveChanges(IDataServiceImplementation storage)
         {
+            IEntityEntry<TEntity> entry = Entry;
             foreach (TEntity entity in loaded.Values.Concat(added).ToList())
             {
-                var details = Entry.DetailsOf(entity);
+                var details = entry.DetailsOf(entity);
                 if (details.IsChanged)
                 {
                     loaded[storage.Save(details.Implementation)] = entity;
