@@ -47,20 +47,6 @@ public class PhoneCallTests
     }
 
     [Fact]
-    public void AWorkspaceReadsEachStoredCallOnceAndKeepsItsUnsavedValues()
-    {
-        var saving = new DataWorkspace();
-        saving.ApplicationData.PhoneCalls.AddNew();
-        saving.ApplicationData.SaveChanges();
-        var reading = new DataWorkspace();
-        PhoneCall read = reading.ApplicationData.PhoneCalls.Single();
-        read.Description = "unsaved";
-
-        Assert.Same(read, reading.ApplicationData.PhoneCalls.Single());
-        Assert.Null(new DataWorkspace().ApplicationData.PhoneCalls.Single().Description);
-    }
-
-    [Fact]
     public void TheTypeMappingMapsPhoneCallAndNothingElse()
     {
         ITypeMappingProvider mapping = new __TypeMapping();

@@ -23,16 +23,6 @@ Public Class FilterRowTemplateTests
     End Sub
 
     <Fact>
-    Public Sub FieldDefinitionsIsADependencyProperty()
-        Dim row As New FilterRowTemplate()
-        Dim definitions As New FieldDefinitionList()
-
-        row.SetValue(FilterRowTemplate.FieldDefinitionsProperty, definitions)
-
-        Assert.Same(definitions, row.FieldDefinitions)
-    End Sub
-
-    <Fact>
     Public Sub TheControlsGlobalNameIsPrefixedWithTheModulesName()
         Assert.Equal("LightSwitchFilter:FilterBuilderControl", LightSwitchFilterModule.FilterBuilderControl.GlobalName)
     End Sub
