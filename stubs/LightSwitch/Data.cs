@@ -85,7 +85,7 @@ namespace Microsoft.LightSwitch.Framework.Base
         {
             foreach (IEntitySetStorage entitySet in entitySets.Values)
             {
-                entitySet.SaveChanges(Implementation);
+                entitySet.SaveChanges();
             }
         }
 
@@ -150,7 +150,7 @@ namespace Microsoft.LightSwitch.Framework
 
     internal interface IEntitySetStorage
     {
-        void SaveChanges(IDataServiceImplementation storage);
+        void SaveChanges();
     }
 
     /// <summary>
@@ -208,15 +208,16 @@ namespace Microsoft.LightSwitch.Framework
             return GetEnumerator();
         }
 
-        void IEntitySetStorage.SaveChanges(IDataServiceImplementation storage)
+        void IEntitySetStorage.SaveChanges()
         {
             IEntityEntry<TEntity> entry = Entry;
+            IDataServiceImplementation implementation = storage();
             foreach (TEntity entity in loaded.Values.Concat(added).ToList())
             {
                 var details = entry.DetailsOf(entity);
                 if (details.IsChanged)
                 {
-                    loaded[storage.Save(details.Implementation)] = entity;
+                    loaded[implementation.Save(details.Implementation)] = entity;
                     details.IsChanged = false;
                 }
             }
