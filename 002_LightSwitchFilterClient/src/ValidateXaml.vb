@@ -64,6 +64,8 @@ Public NotInheritable Class ValidateXaml
             End If
         Catch
             Return "Xaml not well formed, could not parse as XML"
+        Finally
+            reader.Dispose()
         End Try
 
         Try
