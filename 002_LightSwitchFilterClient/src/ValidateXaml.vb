@@ -52,8 +52,13 @@ Public NotInheritable Class ValidateXaml
                     ' Keeps the simple name before the first comma. "MyLib, Version=...,
                     ' Culture=neutral" gives "MyLib".
                     assemblyName = assemblyName.Substring(0, assemblyName.IndexOf(","c))
+                    Dim oldNamespace As XNamespace = attr.Value
                     attr.Value = Convert.ToString(attr.Value) & ";assembly=" & assemblyName
                     root.Add(attr)
+                    ' The elements written with that prefix move to the namespace it now declares.
+                    For Each element In root.DescendantsAndSelf().Where(Function(e) e.Name.Namespace = oldNamespace)
+                        element.Name = XName.Get(element.Name.LocalName, attr.Value)
+                    Next
                 End If
                 attr = nextAttr
             End While

@@ -1,9 +1,10 @@
 Imports LightSwitchFilter.Client
 Imports Xunit
 
-' Two namespaces of this assembly, for markup that declares them without naming an assembly.
+' Two namespaces of this assembly, for markup that declares them, and uses one, without naming an assembly.
 Namespace Widgets
     Public Class Knob
+        Inherits System.Windows.Controls.Control
     End Class
 End Namespace
 
@@ -45,8 +46,10 @@ Public Class ValidateXamlTests
         Assert.Equal("", ValidateXaml.GetXamlErrors(Resource("UnknownRoot.xaml")))
     End Sub
 
-    <Fact>
-    Public Sub EachClrNamespaceGetsTheCallersAssemblyAndTheClassIsDropped()
-        Assert.Equal("No errors detected", ValidateXaml.GetXamlErrors(Resource("TwoClrNamespaces.xaml")))
+    <Theory>
+    <InlineData("TwoClrNamespaces.xaml")>
+    <InlineData("ClrNamespaceElement.xaml")>
+    Public Sub EachClrNamespaceGetsTheCallersAssemblyAndTheClassIsDropped(name As String)
+        Assert.Equal("No errors detected", ValidateXaml.GetXamlErrors(Resource(name)))
     End Sub
 End Class
