@@ -1,4 +1,4 @@
-' Stand-in for Silverlight's API (see README): the controls part 002 uses and its markup holds, items and
+' Stand-in for Silverlight's API (see README): the controls the filter library uses and its markup holds, items and
 ' their containers, templates and popups. No layout, drawing, styles or themes.
 Imports System.Collections.ObjectModel
 Imports System.Windows.Data

@@ -1,5 +1,5 @@
 ' Stand-in for Silverlight's API (see README): elements with name, parents, data context, visibility,
-' focus and the events part 002 handles, and calls that raise pointer and key input as a device would.
+' focus and the events the filter library handles, and calls that raise pointer and key input as a device would.
 Imports System.Reflection
 Imports System.Runtime.ExceptionServices
 Imports System.Windows.Input
