@@ -53,7 +53,7 @@ Public NotInheritable Class ValidateXaml
                     ' Culture=neutral" gives "MyLib".
                     assemblyName = assemblyName.Substring(0, assemblyName.IndexOf(","c))
                     Dim oldNamespace As XNamespace = attr.Value
-                    attr.Value = Convert.ToString(attr.Value) & ";assembly=" & assemblyName
+                    attr.Value = attr.Value & ";assembly=" & assemblyName
                     root.Add(attr)
                     ' The elements written with that prefix move to the namespace it now declares.
                     For Each element In root.DescendantsAndSelf().Where(Function(e) e.Name.Namespace = oldNamespace)
@@ -75,8 +75,8 @@ Public NotInheritable Class ValidateXaml
 
         Try
             ' attempt to parse the control to see if it is well formed for WPF.
-                Dim loadResults = XamlReader.Load(xdoc.ToString())
-                Return "No errors detected"
+            XamlReader.Load(xdoc.ToString())
+            Return "No errors detected"
         Catch
         End Try
 
@@ -100,7 +100,7 @@ Public NotInheritable Class ValidateXaml
                     ' element is put back before its attributes are probed.
                     removeNode.Container.Remove()
                     Try
-                        Dim loadResults = XamlReader.Load(xdoc.ToString())
+                        XamlReader.Load(xdoc.ToString())
                         Dim sourceXaml = removeNode.Container.ToString()
                         AddBack(removeNode)
 
@@ -112,13 +112,13 @@ Public NotInheritable Class ValidateXaml
                             For Each attr In removeElement.Attributes().ToList()
                                 Try
                                     attr.Remove()
-                                    loadResults = XamlReader.Load(xdoc.ToString())
-                                    Return "Error detected in: " & vbLf & vbLf & Convert.ToString(sourceXaml) & vbLf & vbLf & "Attribute: " & attr.ToString()
+                                    XamlReader.Load(xdoc.ToString())
+                                    Return "Error detected in: " & vbLf & vbLf & sourceXaml & vbLf & vbLf & "Attribute: " & attr.ToString()
                                 Catch
                                 End Try
                             Next
                         End If
-                        Return "Error found in:" & vbLf & vbLf & Convert.ToString(sourceXaml)
+                        Return "Error found in:" & vbLf & vbLf & sourceXaml
                     Catch
                     End Try
                     ' Restores the element to its original position before the next candidate is
@@ -145,14 +145,14 @@ Public NotInheritable Class ValidateXaml
         End If
     End Sub
 
-    Private Shared Function RecurseBuildElements(parent As XContainer, xdoc As XContainer) As Integer
+    Private Shared Function RecurseBuildElements(parent As XContainer, container As XContainer) As Integer
         ' The previous sibling is captured before anything is removed, which is what AddBack
         ' relies on.
-        Dim xe As New XamlElement With {.Container = xdoc, .Parent = parent, .Previous = xdoc.PreviousNode}
+        Dim xe As New XamlElement With {.Container = container, .Parent = parent, .Previous = container.PreviousNode}
         Elements.Add(xe)
-        Dim maxChildLevel As Integer = (From desc In xdoc.Elements().OfType(Of XContainer)() Select RecurseBuildElements(xdoc, desc)).Sum()
+        Dim descendantCount As Integer = (From desc In container.Elements() Select RecurseBuildElements(container, desc)).Sum()
 
-        xe.Level = maxChildLevel
-        Return maxChildLevel + 1
+        xe.Level = descendantCount
+        Return descendantCount + 1
     End Function
 End Class
