@@ -29,7 +29,7 @@ namespace LightSwitchApplication
             // against every call in the collection, not just the three named types, so calls with
             // any other CallType value lower all three percentages without being shown.
             var NoOfRecords = PhoneCallsAll.Count(); 
-            // The count is stored as a double so the percentage division above stays floating
+            // The count is stored as a double so the percentage division below stays floating
             // point. CallType is compared with == on strings, which is an ordinal, case-sensitive
             // match, so a value such as "sales" or "Sales " is not counted here. A call whose
             // CallType is null matches none of the three filters.
